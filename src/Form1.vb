@@ -198,7 +198,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub TxtCons_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TxtCons_TextChanged(sender As Object, e As EventArgs) Handles TxtCons.TextChanged
 
 
         TxtCons.ScrollBars = ScrollBars.Vertical
@@ -300,8 +300,8 @@ Public Class Form1
 
     Private Sub SetResult(ByVal s As String)
 
-        'Si dans un autre thread
-        If LbMd5.InvokeRequired Then
+        'Si dans un autre thread (LbMd5, still hidden, has no handle: Mono then never asks for Invoke)
+        If Me.InvokeRequired Then
             'Appel depuis un Thread secondaire
             Dim d As New GetResult(AddressOf SetResult)
             Me.Invoke(d, New Object() {s})
@@ -442,8 +442,13 @@ Public Class Form1
     Private Sub BkWDiskpartEnd_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BkWDiskpartEnd.DoWork
         Dim arg As String = ""
         arg = " /s " & Chr(34) & _tempPath & "\AUMCT\bin\diskpart_cmd.txt" & Chr(34)
-        TxtCons.Text = StartProcess("DISKPART.exe", arg)
-        PGB.Value += 5
+        Dim output As String = StartProcess("DISKPART.exe", arg)
+        ' Controls are set on the UI thread: Mono's X11 driver fails when a worker sets them.
+        Invoke(New MethodInvoker(
+            Sub()
+                TxtCons.Text = output
+                PGB.Value += 5
+            End Sub))
         ' Each worker starts the next one, so formatting, extraction and boot files always run in
         ' that order.
         BWorkDecom.RunWorkerAsync()
@@ -455,21 +460,25 @@ Public Class Form1
         ' with no space.
         arg = " x -y " & Chr(34) & OpenFileDialogIso.FileName & Chr(34) & " -o" & Chr(34) & CmbUsbDisks.Text & Chr(34)
         ' OsType picks the bin subfolder that matches the OS bitness.
-        TxtCons.Text = StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", arg)
-        ' Success is judged only by the archiver's summary line appearing in the console text,
-        ' case-insensitively. Any other ending counts as failure.
-        If InStr(1, TxtCons.Text, "Everything is Ok", vbTextCompare) > 0 Then
-            MsgBox("Votre média USB est prêt, vous pouvez l'éjecter.", MsgBoxStyle.Information)
+        Dim output As String = StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", arg)
+        Invoke(New MethodInvoker(
+            Sub()
+                TxtCons.Text = output
+                ' Success is judged only by the archiver's summary line appearing in the console text,
+                ' case-insensitively. Any other ending counts as failure.
+                If InStr(1, TxtCons.Text, "Everything is Ok", vbTextCompare) > 0 Then
+                    MsgBox("Votre média USB est prêt, vous pouvez l'éjecter.", MsgBoxStyle.Information)
 
-            LbWelcome.Text = "Opération terminée. Vous pouvez quitter l'application."
-            BWorkDecomp2.RunWorkerAsync()
-        Else
-            MsgBox("Une erreur est survenue.", MsgBoxStyle.Critical)
-            TxtCons.BackColor = Color.Maroon
-            PGB.Visible = False
-            FlatClose1.Visible = True
+                    LbWelcome.Text = "Opération terminée. Vous pouvez quitter l'application."
+                    BWorkDecomp2.RunWorkerAsync()
+                Else
+                    MsgBox("Une erreur est survenue.", MsgBoxStyle.Critical)
+                    TxtCons.BackColor = Color.Maroon
+                    PGB.Visible = False
+                    FlatClose1.Visible = True
 
-        End If
+                End If
+            End Sub))
     End Sub
 
     'boot_files.7z
@@ -481,26 +490,31 @@ Public Class Form1
             Dim argum As String = ""
             argum = " x -y " & Chr(34) & _tempPath & "\AUMCT\bin\boot_files.7z" & Chr(34) & " -o" & Chr(34) & CmbUsbDisks.Text & Chr(34)
             StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", argum)
-            TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
-
-            PGB.Visible = False
-            FlatClose1.Visible = True
+            Invoke(New MethodInvoker(
+                Sub()
+                    TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
+                    PGB.Visible = False
+                    FlatClose1.Visible = True
+                End Sub))
 
         ElseIf File.Exists(CmbUsbDisks.Text & "sources\bravoto.ltsc_release_updater.xml") Then
             Dim argum As String = ""
             argum = " x -y " & Chr(34) & _tempPath & "\AUMCT\bin\boot_files.7z" & Chr(34) & " -o" & Chr(34) & CmbUsbDisks.Text & Chr(34)
             StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", argum)
-            TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
-
-            PGB.Visible = False
-            FlatClose1.Visible = True
+            Invoke(New MethodInvoker(
+                Sub()
+                    TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
+                    PGB.Visible = False
+                    FlatClose1.Visible = True
+                End Sub))
         Else
 
-            TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
-
-
-            PGB.Visible = False
-            FlatClose1.Visible = True
+            Invoke(New MethodInvoker(
+                Sub()
+                    TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
+                    PGB.Visible = False
+                    FlatClose1.Visible = True
+                End Sub))
         End If
 
     End Sub

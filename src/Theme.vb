@@ -20,15 +20,16 @@ Public Class FormSkin
         SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw, True)
     End Sub
 
+    'The form follows the pointer's screen position, which stays right while the form moves.
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
         MyBase.OnMouseDown(e)
         _dragging = e.Button = MouseButtons.Left AndAlso e.Y < HeaderHeight
-        _dragFrom = e.Location
+        _dragFrom = MousePosition - New Size(FindForm().Location)
     End Sub
 
     Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
         MyBase.OnMouseMove(e)
-        If _dragging Then FindForm().Location += New Size(e.X - _dragFrom.X, e.Y - _dragFrom.Y)
+        If _dragging Then FindForm().Location = MousePosition - New Size(_dragFrom)
     End Sub
 
     Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
