@@ -490,32 +490,17 @@ Public Class Form1
             Dim argum As String = ""
             argum = " x -y " & Chr(34) & _tempPath & "\AUMCT\bin\boot_files.7z" & Chr(34) & " -o" & Chr(34) & CmbUsbDisks.Text & Chr(34)
             StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", argum)
-            Invoke(New MethodInvoker(
-                Sub()
-                    TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
-                    PGB.Visible = False
-                    FlatClose1.Visible = True
-                End Sub))
-
         ElseIf File.Exists(CmbUsbDisks.Text & "sources\bravoto.ltsc_release_updater.xml") Then
             Dim argum As String = ""
             argum = " x -y " & Chr(34) & _tempPath & "\AUMCT\bin\boot_files.7z" & Chr(34) & " -o" & Chr(34) & CmbUsbDisks.Text & Chr(34)
             StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", argum)
-            Invoke(New MethodInvoker(
-                Sub()
-                    TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
-                    PGB.Visible = False
-                    FlatClose1.Visible = True
-                End Sub))
-        Else
-
-            Invoke(New MethodInvoker(
-                Sub()
-                    TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
-                    PGB.Visible = False
-                    FlatClose1.Visible = True
-                End Sub))
         End If
+        Invoke(New MethodInvoker(
+            Sub()
+                TxtCons.Text = "Merci d'avoir utilisé cet outil :)"
+                PGB.Visible = False
+                FlatClose1.Visible = True
+            End Sub))
 
     End Sub
 

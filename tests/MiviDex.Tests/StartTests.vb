@@ -1,16 +1,14 @@
+' Job 1: the start, and Form_Load's check of the unpacked 7-Zip.
 Public Class StartTests
     <Fact>
     Sub Start_WithStubs_ShowsVersionAndUsbGroup()
-        InstallStubs()
-        Dim form = ShowForm1()
-        Try
-            Assert.StartsWith("Bravoto USB Media Creation Tool " & form.ProductVersion, form.TxtCons.Text)
-            Assert.True(form.GrpbUSB.Visible)
-            Assert.Empty(Dialogs)
-            Assert.Equal("   Bravoto USB Media Creation Tool", form.FormSkin1.Text)
-        Finally
-            CloseForm1(form)
-        End Try
+        WithForm1(
+            Sub(form)
+                Assert.StartsWith("Bravoto USB Media Creation Tool " & GetType(Form1).Assembly.GetName().Version.ToString(), form.TxtCons.Text)
+                Assert.True(form.GrpbUSB.Visible)
+                Assert.Equal("   Bravoto USB Media Creation Tool", form.FormSkin1.Text)
+                Assert.Empty(Dialogs)
+            End Sub)
     End Sub
 
     <Fact>
@@ -19,9 +17,9 @@ Public Class StartTests
         File.Delete(Path.Combine(Bin, "x86", "7z.dll"))
         Dim form = ShowForm1()
         Try
-            Assert.Contains("Programme incomplet. Ne pas décompresser le SFX AUMCT manuellement. Il ne sera pas possible de créer un média USB.", Dialogs)
+            Assert.Equal({"Programme incomplet. Ne pas décompresser le SFX AUMCT manuellement. Il ne sera pas possible de créer un média USB."}, Dialogs)
             Assert.False(form.GrpbUSB.Visible)
-            Assert.EndsWith(" - Limité", form.FormSkin1.Text)
+            Assert.Equal("   Bravoto USB Media Creation Tool - Limité", form.FormSkin1.Text)
         Finally
             CloseForm1(form)
         End Try

@@ -44,6 +44,17 @@ Module Ui
         Return form
     End Function
 
+    ' Runs test on Form1 shown with the stubs in place, then closes it.
+    Sub WithForm1(test As Action(Of Form1))
+        InstallStubs()
+        Dim form = ShowForm1()
+        Try
+            test(form)
+        Finally
+            CloseForm1(form)
+        End Try
+    End Sub
+
     Sub CloseForm1(form As Form1)
         If Not form.IsDisposed Then form.Close()
         Pump(Function() form.IsDisposed)

@@ -19,21 +19,17 @@ Public Class UsbMediaTests
         Return iso
     End Function
 
-    ' Form1 with the ISO chosen and the drive in the drop-down, after "Valider" has run to its end.
-    Private Function Valider(iso As String, Optional ntfs As Boolean = False) As Form1
-        InstallStubs()
-        Dim form = ShowForm1()
+    ' Chooses iso and the drive, clicks "Valider" and waits for the end of the run.
+    Private Sub Valider(form As Form1, iso As String)
         AddHandler form.TxtCons.TextChanged, Sub() Shown.AppendLine(form.TxtCons.Text)
         form.OpenFileDialogIso.FileName = iso
         form.GrpbUSB.Enabled = True
         form.CmbUsbDisks.Items.Add(Drive)
         form.CmbUsbDisks.SelectedIndex = 0
-        If ntfs Then form.RdBNTFS.Checked = True
         Click(form.BtnValidDisk)
         Assert.True(form.Timer1.Enabled)
         Pump(Function() form.FlatClose1.Visible)
-        Return form
-    End Function
+    End Sub
 
     Private Function Script() As String()
         Return File.ReadAllLines(Path.Combine(Bin, "diskpart_cmd.txt"))
@@ -41,99 +37,81 @@ Public Class UsbMediaTests
 
     <Fact>
     Sub Valider_WithMarkerFile_FormatsUnpacksAndAddsBootFiles()
-        Dim form = Valider(MakeIso("setup.exe", "sources/mividex.xml"))
-        Try
-            Dim letter = Drive.Substring(0, Drive.Length - 2)
-            Assert.Equal({"select volume " & letter, "clean", "create partition primary", "format fs=fat32 quick", "active", "assign letter=" & letter, "exit"}, Script())
-            Assert.Contains("DISKPART> format fs=fat32 quick", Shown.ToString())
-            Assert.Contains("Everything is Ok", Shown.ToString())
-            Assert.Equal("setup.exe", File.ReadAllText(Drive & "setup.exe"))
-            Assert.True(File.Exists(Drive & "efi/boot/README.txt"))
-            Assert.Equal({"Votre média USB est prêt, vous pouvez l'éjecter."}, Dialogs)
-            Assert.Equal("Opération terminée. Vous pouvez quitter l'application.", form.LbWelcome.Text)
-            Assert.Equal("Merci d'avoir utilisé cet outil :)", form.TxtCons.Text)
-            Assert.False(form.PGB.Visible)
-        Finally
-            CloseForm1(form)
-        End Try
+        Dim iso = MakeIso("setup.exe", "sources/mividex.xml")
+        WithForm1(
+            Sub(form)
+                Valider(form, iso)
+                Dim letter = Drive.Substring(0, Drive.Length - 2)
+                Assert.Equal({"select volume " & letter, "clean", "create partition primary", "format fs=fat32 quick", "active", "assign letter=" & letter, "exit"}, Script())
+                Assert.Contains("DISKPART> format fs=fat32 quick", Shown.ToString())
+                Assert.Contains("Everything is Ok", Shown.ToString())
+                Assert.Equal("setup.exe", File.ReadAllText(Drive & "setup.exe"))
+                Assert.True(File.Exists(Drive & "efi/boot/README.txt"))
+                Assert.Equal({"Votre média USB est prêt, vous pouvez l'éjecter."}, Dialogs)
+                Assert.Equal("Opération terminée. Vous pouvez quitter l'application.", form.LbWelcome.Text)
+                Assert.Equal("Merci d'avoir utilisé cet outil :)", form.TxtCons.Text)
+                Assert.False(form.PGB.Visible)
+            End Sub)
     End Sub
 
     <Fact>
     Sub Valider_NtfsWithoutMarkerFile_AddsNoBootFiles()
-        Dim form = Valider(MakeIso("setup.exe"), ntfs:=True)
-        Try
-            Assert.False(form.LbInfoSize.Visible)
-            Assert.Equal("format fs=ntfs quick", Script()(3))
-            Assert.True(File.Exists(Drive & "setup.exe"))
-            Assert.False(Directory.Exists(Drive & "efi"))
-            Assert.Equal("Merci d'avoir utilisé cet outil :)", form.TxtCons.Text)
-        Finally
-            CloseForm1(form)
-        End Try
+        Dim iso = MakeIso("setup.exe")
+        WithForm1(
+            Sub(form)
+                form.RdBNTFS.Checked = True
+                Assert.False(form.LbInfoSize.Visible)
+                Valider(form, iso)
+                Assert.Equal("format fs=ntfs quick", Script()(3))
+                Assert.True(File.Exists(Drive & "setup.exe"))
+                Assert.False(Directory.Exists(Drive & "efi"))
+                Assert.Equal("Merci d'avoir utilisé cet outil :)", form.TxtCons.Text)
+                form.RdBFat32.Checked = True
+                Assert.True(form.LbInfoSize.Visible)
+            End Sub)
     End Sub
 
     <Fact>
     Sub Valider_FileThatIsNoIso_ReportsError()
         MakeIso()
-        File.WriteAllText(Path.Combine(Work, "image.iso"), "no image")
-        Dim form = Valider(Path.Combine(Work, "image.iso"))
-        Try
-            Assert.Equal({"Une erreur est survenue."}, Dialogs)
-            Assert.Equal(Color.Maroon, form.TxtCons.BackColor)
-            Assert.False(form.PGB.Visible)
-        Finally
-            CloseForm1(form)
-        End Try
+        Dim notIso = Path.Combine(Work, "image.iso")
+        File.WriteAllText(notIso, "no image")
+        WithForm1(
+            Sub(form)
+                Valider(form, notIso)
+                Assert.Equal({"Une erreur est survenue."}, Dialogs)
+                Assert.Equal(Color.Maroon, form.TxtCons.BackColor)
+                Assert.False(form.PGB.Visible)
+            End Sub)
     End Sub
 
     <Fact>
     Sub Valider_WithoutDrive_OnlyWarns()
-        InstallStubs()
-        File.Delete(Path.Combine(Bin, "diskpart_cmd.txt"))
-        Dim form = ShowForm1()
-        Try
-            form.GrpbUSB.Enabled = True
-            Click(form.BtnValidDisk)
-            Pump(Function() Dialogs.Count > 0)
-            Assert.Equal({"Veuillez sélectionner un disque USB à formater !"}, Dialogs)
-            Assert.True(form.GrpbUSB.Enabled)
-            Assert.False(File.Exists(Path.Combine(Bin, "diskpart_cmd.txt")))
-        Finally
-            CloseForm1(form)
-        End Try
-    End Sub
-
-    <Fact>
-    Sub FileSystemChoice_ShowsFat32Warning()
-        InstallStubs()
-        Dim form = ShowForm1()
-        Try
-            form.RdBNTFS.Checked = True
-            Assert.False(form.LbInfoSize.Visible)
-            form.RdBFat32.Checked = True
-            Assert.True(form.LbInfoSize.Visible)
-        Finally
-            CloseForm1(form)
-        End Try
+        WithForm1(
+            Sub(form)
+                File.Delete(Path.Combine(Bin, "diskpart_cmd.txt"))
+                form.GrpbUSB.Enabled = True
+                Click(form.BtnValidDisk)
+                Assert.Equal({"Veuillez sélectionner un disque USB à formater !"}, Dialogs)
+                Assert.True(form.GrpbUSB.Enabled)
+                Assert.False(File.Exists(Path.Combine(Bin, "diskpart_cmd.txt")))
+            End Sub)
     End Sub
 
     <Fact>
     Sub Timer_CountsSecondsAndMovesProgress()
-        InstallStubs()
-        Dim form = ShowForm1()
-        Try
-            form.Timer1.Enabled = True
-            Raise(form.Timer1, "OnTick", EventArgs.Empty)
-            Assert.Equal("1", form.LbChrono.Text)
-            form.LbChrono.Text = "84"
-            Raise(form.Timer1, "OnTick", EventArgs.Empty)
-            Assert.Equal(3, form.PGB.Value)
-            form.LbChrono.Text = "144"
-            Raise(form.Timer1, "OnTick", EventArgs.Empty)
-            Assert.Equal(ProgressBarStyle.Marquee, form.PGB.Style)
-            Assert.False(form.Timer1.Enabled)
-        Finally
-            CloseForm1(form)
-        End Try
+        WithForm1(
+            Sub(form)
+                form.Timer1.Enabled = True
+                Raise(form.Timer1, "OnTick", EventArgs.Empty)
+                Assert.Equal("1", form.LbChrono.Text)
+                form.LbChrono.Text = "84"
+                Raise(form.Timer1, "OnTick", EventArgs.Empty)
+                Assert.Equal(3, form.PGB.Value)
+                form.LbChrono.Text = "144"
+                Raise(form.Timer1, "OnTick", EventArgs.Empty)
+                Assert.Equal(ProgressBarStyle.Marquee, form.PGB.Style)
+                Assert.False(form.Timer1.Enabled)
+            End Sub)
     End Sub
 End Class
