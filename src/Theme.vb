@@ -88,10 +88,6 @@ End Class
 'A label that takes a Transparent back colour.
 Public Class FlatLabel
     Inherits Label
-
-    Public Sub New()
-        SetStyle(ControlStyles.SupportsTransparentBackColor, True)
-    End Sub
 End Class
 
 'A drop-down list that draws its items, the highlighted one in HoverColor.
