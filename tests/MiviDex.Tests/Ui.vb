@@ -5,7 +5,7 @@ Imports System.Security.Principal
 
 ' Drives Form1 on the test's own thread: pumps its messages and answers the dialogs it opens.
 Module Ui
-    Public ReadOnly Root As String = FindRoot(AppDomain.CurrentDomain.BaseDirectory)
+    Private ReadOnly Root As String = FindRoot(AppDomain.CurrentDomain.BaseDirectory)
     Public ReadOnly Bin As String = Path.Combine(Path.GetTempPath(), "AUMCT", "bin")
     Public ReadOnly Dialogs As New List(Of String)
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
