@@ -113,7 +113,7 @@ Public Class Form1
     'GET MD5
     Private Sub GetMD5()
 
-        PGB.Visible = True
+        Invoke(New MethodInvoker(Sub() PGB.Visible = True))
 
         Dim fileFullPath As String = OpenFileDialogIso.FileName
 
@@ -161,11 +161,13 @@ Public Class Form1
 
         Dim Process1 As New Process
         AddHandler Process1.OutputDataReceived, AddressOf DisplayOutput
+        AddHandler Process1.ErrorDataReceived, AddressOf DisplayOutput
         Process1.StartInfo.CreateNoWindow = True
         Process1.StartInfo.UseShellExecute = False
         ' Code page 850 decodes console output so accented characters from diskpart and the
         ' archiver show correctly.
         Process1.StartInfo.StandardOutputEncoding = Encoding.GetEncoding(850)
+        Process1.StartInfo.StandardErrorEncoding = Encoding.GetEncoding(850)
         Process1.StartInfo.RedirectStandardInput = True
         Process1.StartInfo.RedirectStandardOutput = True
         Process1.StartInfo.RedirectStandardError = True
@@ -176,12 +178,13 @@ Public Class Form1
         ' must be set before BeginOutputReadLine.
         Process1.SynchronizingObject = TxtCons
         Process1.BeginOutputReadLine()
+        Process1.BeginErrorReadLine()
 
         Dim SortieStandardConsole As StreamWriter = Process1.StandardInput
         SortieStandardConsole.WriteLine()
 
-        ' With asynchronous output, WaitForExit() with no timeout also waits for the output stream
-        ' to end. All lines are therefore in TxtCons before the return below.
+        ' With asynchronous output, WaitForExit() with no timeout also waits for the output and error
+        ' streams to end. All lines are therefore in TxtCons before the return below.
         Process1.WaitForExit()
         Process1.Close()
 
@@ -191,7 +194,7 @@ Public Class Form1
     End Function
 
 
-    'Output stdout
+    'Output stdout/stderr
     Private Sub DisplayOutput(ByVal sendingProcess As Object, ByVal output As DataReceivedEventArgs)
 
         TxtCons.AppendText(output.Data & vbCrLf)
@@ -366,21 +369,25 @@ Public Class Form1
                     ' The limit is 7,111,111,360 bytes, about 7.1 GB, so drives sold as 8 GB still
                     ' pass. Smaller drives are listed as incompatible and never added to the combo
                     ' box.
-                    If drive.TotalSize > 7111111360 Then
+                    ' Controls are set on the UI thread, as in the workers below.
+                    Invoke(New MethodInvoker(
+                        Sub()
+                            If drive.TotalSize > 7111111360 Then
 
-                        CmbUsbDisks.Items.Add(drive.Name)
+                                CmbUsbDisks.Items.Add(drive.Name)
 
-                        RtxbUsbDisks.Text = RtxbUsbDisks.Text & drive.Name & " " & drive.VolumeLabel & " - " & drive.DriveFormat
-                        RtxbUsbDisks.Text = RtxbUsbDisks.Text & Environment.NewLine
-
-
-                    Else
+                                RtxbUsbDisks.Text = RtxbUsbDisks.Text & drive.Name & " " & drive.VolumeLabel & " - " & drive.DriveFormat
+                                RtxbUsbDisks.Text = RtxbUsbDisks.Text & Environment.NewLine
 
 
-                        RtxbUsbDisks.Text = RtxbUsbDisks.Text & drive.Name & " " & drive.VolumeLabel & " | Incompatible"
-                        RtxbUsbDisks.Text = RtxbUsbDisks.Text & Environment.NewLine
+                            Else
 
-                    End If
+
+                                RtxbUsbDisks.Text = RtxbUsbDisks.Text & drive.Name & " " & drive.VolumeLabel & " | Incompatible"
+                                RtxbUsbDisks.Text = RtxbUsbDisks.Text & Environment.NewLine
+
+                            End If
+                        End Sub))
 
                 End If
 

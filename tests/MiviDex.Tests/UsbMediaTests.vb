@@ -85,6 +85,22 @@ Public Class UsbMediaTests
             End Sub)
     End Sub
 
+    ' An image cut short, as by an unfinished download, makes 7-Zip write an error line for each
+    ' file it can't unpack: more than its error pipe holds.
+    <Fact>
+    Sub Valider_IsoCutShort_ShowsEachErrorAndEnds()
+        Dim iso = MakeIso(Enumerable.Range(1, 2000).Select(Function(i) "sources/install_part_" & i & ".swm").ToArray())
+        Using image = File.Open(iso, FileMode.Open)
+            image.SetLength(image.Length \ 4)
+        End Using
+        WithForm1(
+            Sub(form)
+                Valider(form, iso)
+                Assert.Equal({"Une erreur est survenue."}, Dialogs)
+                Assert.Contains("ERROR: Data Error : sources/install_part_999.swm", form.TxtCons.Text)
+            End Sub)
+    End Sub
+
     <Fact>
     Sub Valider_WithoutDrive_OnlyWarns()
         WithForm1(
