@@ -17,7 +17,7 @@ Public Class Form1
     Dim th_MD5 As Thread
     Dim th_Extract As Thread
     Private Delegate Sub GetResult(s As String)
-    Private Delegate Sub GetValue(ByVal [String] As String, ByVal value As Integer)
+    Private Delegate Sub GetValue(ByVal status As String, ByVal value As Integer)
 
 
     Private Sub Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -94,16 +94,16 @@ Public Class Form1
         System.IO.Directory.Delete(_tempPath & "\AUMCT\bin", True) ' xoa
     End Sub
 
-    Private Sub SetValue(ByVal [String] As String, ByVal value As Integer)
+    Private Sub SetValue(ByVal status As String, ByVal value As Integer)
 
         ' GetMD5 runs on th_MD5, so updates go to the UI thread. Invoke is synchronous, so hashing
         ' waits on each update.
         If PGB.InvokeRequired Then
             Dim d As New GetValue(AddressOf SetValue)
-            Me.Invoke(d, New Object() {[String], value})
+            Me.Invoke(d, New Object() {status, value})
         Else
             PGB.Value = value
-            LbWelcome.Text = [String] & " (" & value & " %)"
+            LbWelcome.Text = status & " (" & value & " %)"
 
             If value > 100 Then Return
 
@@ -180,8 +180,8 @@ Public Class Form1
         Process1.BeginOutputReadLine()
         Process1.BeginErrorReadLine()
 
-        Dim SortieStandardConsole As StreamWriter = Process1.StandardInput
-        SortieStandardConsole.WriteLine()
+        Dim EntreeStandardConsole As StreamWriter = Process1.StandardInput
+        EntreeStandardConsole.WriteLine()
 
         ' With asynchronous output, WaitForExit() with no timeout also waits for the output and error
         ' streams to end. All lines are therefore in TxtCons before the return below.
@@ -219,7 +219,7 @@ Public Class Form1
         processInfoObj2.StandardOutputEncoding = Encoding.GetEncoding(850)
         processInfoObj2.RedirectStandardOutput = True
         processInfoObj2.CreateNoWindow = True
-        Dim result As String = [String].Empty
+        Dim result As String = String.Empty
         Try
             Dim p As Process = Process.Start(processInfoObj2)
             result = p.StandardOutput.ReadToEnd()
@@ -315,7 +315,7 @@ Public Class Form1
 
             'Verification MD5
             If String.Equals(s, "F7809E660BF0E6ACF97C36688AE264E8", StringComparison.InvariantCultureIgnoreCase) Then
-                LbMd5.BackColor = color.Green
+                LbMd5.BackColor = Color.Green
                 MessageBox.Show("Cette version correspond à Bravoto 10.4-1805 :)", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 GrpbUSB.Enabled = True
@@ -324,7 +324,7 @@ Public Class Form1
                 BkwUsbList.RunWorkerAsync()
 
             ElseIf String.Equals(s, "E2FC55B471FF59DE75AD54CABEB544C6", StringComparison.InvariantCultureIgnoreCase) Then
-                LbMd5.BackColor = color.Green
+                LbMd5.BackColor = Color.Green
                 MessageBox.Show("Cette version correspond à Bravoto 10.LTSC-1801 :)", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 GrpbUSB.Enabled = True
