@@ -448,7 +448,7 @@ Public Class Form1
 
     Private Sub BkWDiskpartEnd_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BkWDiskpartEnd.DoWork
         Dim arg As String = ""
-        arg = " /s " & Chr(34) & _tempPath & "\AUMCT\bin\diskpart_cmd.txt" & Chr(34)
+        arg = " /s " & ControlChars.Quote & _tempPath & "\AUMCT\bin\diskpart_cmd.txt" & ControlChars.Quote
         Dim output As String = StartProcess("DISKPART.exe", arg)
         ' Controls are set on the UI thread: Mono's X11 driver fails when a worker sets them.
         Invoke(New MethodInvoker(
@@ -465,7 +465,7 @@ Public Class Form1
         Dim arg As String = ""
         ' "x" keeps folder paths, "-y" answers every prompt, and "-o" must be followed by the path
         ' with no space.
-        arg = " x -y " & Chr(34) & OpenFileDialogIso.FileName & Chr(34) & " -o" & Chr(34) & CmbUsbDisks.Text & Chr(34)
+        arg = " x -y " & ControlChars.Quote & OpenFileDialogIso.FileName & ControlChars.Quote & " -o" & ControlChars.Quote & CmbUsbDisks.Text & ControlChars.Quote
         ' OsType picks the bin subfolder that matches the OS bitness.
         Dim output As String = StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", arg)
         Invoke(New MethodInvoker(
@@ -495,11 +495,11 @@ Public Class Form1
         ' Otherwise the run simply finishes.
         If File.Exists(CmbUsbDisks.Text & "sources\mividex.xml") Then
             Dim argum As String = ""
-            argum = " x -y " & Chr(34) & _tempPath & "\AUMCT\bin\boot_files.7z" & Chr(34) & " -o" & Chr(34) & CmbUsbDisks.Text & Chr(34)
+            argum = " x -y " & ControlChars.Quote & _tempPath & "\AUMCT\bin\boot_files.7z" & ControlChars.Quote & " -o" & ControlChars.Quote & CmbUsbDisks.Text & ControlChars.Quote
             StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", argum)
         ElseIf File.Exists(CmbUsbDisks.Text & "sources\bravoto.ltsc_release_updater.xml") Then
             Dim argum As String = ""
-            argum = " x -y " & Chr(34) & _tempPath & "\AUMCT\bin\boot_files.7z" & Chr(34) & " -o" & Chr(34) & CmbUsbDisks.Text & Chr(34)
+            argum = " x -y " & ControlChars.Quote & _tempPath & "\AUMCT\bin\boot_files.7z" & ControlChars.Quote & " -o" & ControlChars.Quote & CmbUsbDisks.Text & ControlChars.Quote
             StartProcess(_tempPath & "\AUMCT\bin\" & OsType & "\7z.exe", argum)
         End If
         Invoke(New MethodInvoker(
