@@ -1,6 +1,6 @@
 Imports System.Drawing
 
-' Jobs 2 to 4: choosing the ISO, with or without its MD5 check, and listing the USB drives.
+' Choosing the ISO, with or without its MD5 check, and listing the USB drives.
 Public Class IsoTests
     <Fact>
     Sub ChooseIso_WithCheck_ShowsTheMd5OfTheFile()

@@ -1,4 +1,4 @@
-' Job 1: the start, and Form_Load's check of the unpacked 7-Zip.
+' The start, and Form_Load's check of the unpacked 7-Zip.
 Public Class StartTests
     <Fact>
     Sub Start_WithStubs_ShowsVersionAndUsbGroup()

@@ -1,6 +1,6 @@
 Imports System.Drawing
 
-' Jobs 5 to 8: "Valider" formats the chosen drive with DiskPart, then 7-Zip unpacks the ISO and
+' "Valider" formats the chosen drive with DiskPart, then 7-Zip unpacks the ISO and
 ' the boot files onto it. A folder stands for the drive, since Mono lists no removable drive.
 Public Class UsbMediaTests
     Private ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "mividex-test")

@@ -1,6 +1,6 @@
 Imports System.Drawing
 
-' Job 9: the borderless window's own header and close button. (Minimizing needs a window
+' The borderless window's own header and close button. (Minimizing needs a window
 ' manager, which Xvfb has not.)
 Public Class WindowTests
     <Fact>
